@@ -1,0 +1,108 @@
+''' <summary>
+''' Holds one logged message; only Status and Summary are required, the rest default to empty
+''' strings.
+''' </summary>
+Public Class ErrorDetail
+    Property Status As LogStates
+    Property Location As String
+    Property Summary As String
+    Property Detail As String
+    Property Ex As Exception
+    Public Sub New(iStatus As LogStates, sSummary As String, Optional sDetail As String = "", Optional sLocation As String = "", Optional oEx As Exception = Nothing)
+        Status = iStatus
+        Summary = sSummary
+        Detail = sDetail
+        Location = sLocation
+        Ex = oEx
+    End Sub
+End Class
+Public Class ucStatusLine
+
+#Region "Properties"
+
+    Dim oError As ErrorDetail
+    Dim bShowDetails As Boolean
+    Dim sLocation As String
+    Public WithEvents ErrorLog As ucErrorLog
+    Public Property ShowDetailsButton()
+        Get
+            Return bShowDetails
+        End Get
+        Set(value)
+            bShowDetails = value
+            cmdDetails.Visible = bShowDetails
+        End Set
+    End Property
+#End Region
+
+#Region "Events"
+    Private Sub ucStatusLine_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        Try
+            ' Replaces the designer's error icon and "Status" placeholder with the information
+            ' icon and a blank line.
+            lblIcon.ImageIndex = 0
+            lblStatus.Text = ""
+        Catch ex As Exception
+            Debug.Print(ex.Message)
+        End Try
+    End Sub
+
+    Public Sub SetStatus(oStatus As ErrorDetail)
+        oError = oStatus
+        If oError.Ex IsNot Nothing Then
+            ' True asks for file and line data; without debug symbols the line number reads 0.
+            Dim oStack As New StackTrace(oError.Ex, True)
+            If oStack.FrameCount > 0 Then
+                ' Changes the passed detail, e.g. "Form1.Save" becomes "Form1.Save L 42"; passing
+                ' the same object again appends another suffix.
+                oError.Location += " L " & oStack.GetFrame(0).GetFileLineNumber.ToString
+            End If
+        End If
+        ' The enum value is used directly as the image index.
+        lblIcon.ImageIndex = oError.Status
+        lblStatus.Text = oError.Summary
+    End Sub
+    Public Sub SetStatus(oState As LogStates, sText As String)
+        oError = New ErrorDetail(oState, sText, "")
+        lblIcon.ImageIndex = oState
+        lblStatus.Text = sText
+    End Sub
+    Private Sub ErrorLog_ErrorLogged(oDetail As ErrorDetail) Handles ErrorLog.ErrorLogged
+        SetStatus(oDetail)
+    End Sub
+    Private Sub ucStatusLine_Resize(sender As Object, e As EventArgs) Handles Me.Resize
+        ' Keeps the icon square, sized by the bar's height.
+        lblIcon.Height = Me.Height
+        lblIcon.Width = Me.Height
+    End Sub
+    Private Sub cmdDetails_Click(sender As Object, e As EventArgs) Handles cmdDetails.Click
+        Try
+            ' Nothing to show before any status is set or after Clear.
+            If oError Is Nothing Then Exit Sub
+            Dim sText As String = ""
+            Select Case oError.Status
+                Case LogStates.LSInfo
+                    sText = "Info @ " & oError.Summary & Chr(13) & Chr(10)
+                Case LogStates.LSWarning
+                    sText = "Warning @ " & oError.Summary & Chr(13) & Chr(10)
+                Case LogStates.LSError
+                    sText = "Error @ " & oError.Summary & Chr(13) & Chr(10)
+                Case LogStates.LSClear
+                    sText = "Clear @ " & oError.Summary & Chr(13) & Chr(10)
+            End Select
+            sText += "Detail: " & oError.Detail & Chr(13) & Chr(10) & "Location: " & oError.Location
+            MsgBox(sText)
+        Catch ex As Exception
+            Debug.Print(ex.Message)
+        End Try
+    End Sub
+    Private Sub cmdClear_Click(sender As Object, e As EventArgs) Handles cmdClear.Click
+        oError = Nothing
+        lblStatus.Text = ""
+        lblIcon.ImageIndex = 0
+
+    End Sub
+
+#End Region
+
+End Class
