@@ -113,7 +113,7 @@ Public Class ucAbout
             tpLicenced.Text = ""
             tpLicenced.Text = ""
         Catch ex As Exception
-            RaiseEvent ErrorRaised(New ErrorDetail(LogStates.Exception, ex.Message, "", sModule & "." & System.Reflection.MethodBase.GetCurrentMethod().Name, ex))
+            RaiseEvent ErrorRaised(New ErrorDetail(LogStates.LSError, ex.Message, "", sModule & "." & System.Reflection.MethodBase.GetCurrentMethod().Name, ex))
         End Try
     End Sub
 
@@ -146,7 +146,7 @@ Public Class ucAbout
         Catch ex As Exception
             ' Failures are reported through ErrorRaised instead of being thrown, so a host that
             ' ignores the event never sees them.
-            RaiseEvent ErrorRaised(New ErrorDetail(LogStates.Exception, ex.Message & ": " & sPageURL, "", sModule & "." & System.Reflection.MethodBase.GetCurrentMethod().Name, ex))
+            RaiseEvent ErrorRaised(New ErrorDetail(LogStates.LSError, ex.Message & ": " & sPageURL, "", sModule & "." & System.Reflection.MethodBase.GetCurrentMethod().Name, ex))
         End Try
     End Sub
 
