@@ -153,20 +153,16 @@ Public Class ErrorLogTests
 
     <Fact>
     Public Sub ColumnWidthsChangedAfterRestoreComeBackInANewControl()
-        Dim sName As String = "logWidthsTest"
-        SaveSetting(Application.ProductName, "Settings", sName & "Widths", "")
-        Dim oLog As ucErrorLog = ShowLog()
-        oLog.Name = sName
-        Rows(oLog).Columns(0).Width = 99
-        oLog = ShowLog()
-        oLog.Name = sName
+        Dim oNewLog As Func(Of ucErrorLog) = Function() New ucErrorLog With {.Name = "logWidthsTest"}
+        ' A width that differs from run to run, so a value saved by an earlier run cannot pass.
+        Dim iWidth As Integer = New Random().Next(100, 200)
+        Dim oLog As ucErrorLog = oNewLog()
         oLog.RestoreColumnWidths()
-        Assert.Equal(120, oLog.ColumnWidths(0))
-        oLog.ColumnWidths = New List(Of Integer) From {137, 250, 260, 40, 180}
-        oLog = ShowLog()
-        oLog.Name = sName
+        oLog.ColumnWidths = New List(Of Integer) From {iWidth, 250, 260, 40, 180}
+        oNewLog().ColumnWidths = New List(Of Integer) From {99, 98, 97, 96, 95}
+        oLog = oNewLog()
         oLog.RestoreColumnWidths()
-        Assert.Equal({137, 250, 260, 40, 180}, oLog.ColumnWidths)
+        Assert.Equal({iWidth, 250, 260, 40, 180}, oLog.ColumnWidths)
     End Sub
 
     <Fact>
