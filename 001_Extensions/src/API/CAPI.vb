@@ -118,12 +118,19 @@ ByVal hWnd As IntPtr
     Public Shared Function LockWorkStation() As Boolean
     End Function
 
+    Public Const FORMAT_MESSAGE_FROM_SYSTEM As Int32 = &H1000
+
+    ''' <summary>
+    ''' Writes the text of a system message into lpBuffer and returns its length, or 0 when there
+    ''' is none.
+    ''' </summary>
+    <DllImport("kernel32", EntryPoint:="FormatMessageA", CharSet:=CharSet.Ansi, ExactSpelling:=True, SetLastError:=True)>
+    Public Shared Function FormatMessage(ByVal dwFlags As Int32, ByVal lpSource As IntPtr, ByVal dwMessageId As Int32, ByVal dwLanguageId As Int32,
+        <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpBuffer As String, ByVal nSize As Int32, ByVal Arguments As IntPtr) As Int32
+    End Function
+
     Public Shared Function APIErrorToString(ByRef lError As Integer) As String
         Try
-            Dim FormatMessage As Object
-
-            Dim FORMAT_MESSAGE_FROM_SYSTEM As Object
-
             Dim sBuffer As String
 
             Dim lErrMsgLen As Integer
@@ -136,7 +143,7 @@ ByVal hWnd As IntPtr
             If lErrMsgLen Then
                 APIErrorToString = Left(sBuffer, lErrMsgLen)
             Else
-                APIErrorToString = "System error code: " & Str(lError)
+                APIErrorToString = "System error code: " & CStr(lError)
             End If
 
             Exit Function
