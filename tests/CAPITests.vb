@@ -1,4 +1,5 @@
 Imports System.IO
+Imports System.Runtime.InteropServices
 Imports System.Threading
 Imports Extensions.API
 
@@ -35,6 +36,13 @@ Public Class CAPITests
     Public Sub APIErrorToStringGivesTheSystemTextOrTheCode()
         Assert.Equal("Access is denied." & vbCrLf, CAPI.APIErrorToString(5))
         Assert.Equal("System error code: 12345", CAPI.APIErrorToString(12345))
+    End Sub
+
+    <Fact>
+    Public Sub StructuresTakeTheWin32Layout()
+        Assert.Equal({8, 20, 16, 12}, {GetType(LASTINPUTINFO), GetType(DROPLISTS), GetType(RECT), GetType(SYSTEM_POWER_STATUS)}.Select(Function(t) Marshal.SizeOf(t)))
+        Assert.Equal(12, Marshal.OffsetOf(GetType(DROPLISTS), "fNC").ToInt32())
+        Assert.Equal(4, Marshal.OffsetOf(GetType(SYSTEM_POWER_STATUS), "BatteryLifeTime").ToInt32())
     End Sub
 
 End Class
