@@ -28,7 +28,7 @@ Public Class ErrorLogTests
     ''' <summary>
     ''' Runs an action that opens a MsgBox, closes the box once it shows and returns its text.
     ''' </summary>
-    Friend Shared Function MsgBoxText(oAction As Action) As String
+    Private Shared Function MsgBoxText(oAction As Action) As String
         Dim sText As String = Nothing
         Dim oTimer As New Timer With {.Interval = 100}
         AddHandler oTimer.Tick,
