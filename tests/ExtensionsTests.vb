@@ -10,6 +10,7 @@ Public Class ExtensionsTests
     <Fact>
     Public Sub SoftTimerKeepsEarlierRunsUntilReset()
         Dim oTimer As New CSoftTimer(False)
+        oTimer.ClockStop()
         Assert.Equal(0L, oTimer.Elapsed)
         oTimer.ClockStart()
         Thread.Sleep(300)

@@ -59,7 +59,9 @@ Public Class CSoftTimer
         End If
     End Sub
     Public Sub ClockStop()
-        lElapsed = lElapsed + Environment.TickCount - lStart
+        If bTime Then
+            lElapsed = lElapsed + Environment.TickCount - lStart
+        End If
         bTime = False
     End Sub
     Public Sub New()
