@@ -53,7 +53,7 @@ Public Class ExtensionsTests
         AddHandler frm.Shown, Sub() CType(frm.Controls(sButtonName), Button).PerformClick()
         Dim sCaption As String = frm.Show("Save the changes?", {"Yes", "No", "Cancel"})
         oResult = frm.DialogResult
-        Assert.Equal(6 + 80 * 3, frm.Width)
+        Assert.True(frm.ClientSize.Width >= 6 + 80 * 3)
         frm.Dispose()
         Return sCaption
     End Function

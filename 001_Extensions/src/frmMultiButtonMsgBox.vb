@@ -27,8 +27,9 @@ Public Class frmMultiButtonMsgBox
                 oNewButton.Left = 3 + 80 * iButtonIndex
                 iButtonIndex += 1
             Next
-            ' Width covers every slot plus margins, so three buttons give 246.
-            Me.Width = 6 + 80 * iButtonIndex
+            ' Width adds the borders to a client area that covers every slot plus margins, so three
+            ' buttons give a client width of 246.
+            Me.Width = 6 + 80 * iButtonIndex + Me.Width - Me.ClientSize.Width
 
             CenterToParent()
             ShowDialog()
