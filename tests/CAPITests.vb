@@ -39,10 +39,13 @@ Public Class CAPITests
     End Sub
 
     <Fact>
-    Public Sub StructuresTakeTheWin32Layout()
+    Public Sub DeclarationsTakeTheWin32Layout()
         Assert.Equal({8, 20, 16, 12}, {GetType(LASTINPUTINFO), GetType(DROPLISTS), GetType(RECT), GetType(SYSTEM_POWER_STATUS)}.Select(Function(t) Marshal.SizeOf(t)))
         Assert.Equal(12, Marshal.OffsetOf(GetType(DROPLISTS), "fNC").ToInt32())
         Assert.Equal(4, Marshal.OffsetOf(GetType(SYSTEM_POWER_STATUS), "BatteryLifeTime").ToInt32())
+        ' The opened key handle and the version data come back to the caller.
+        Assert.All({"RegConnectRegistry", "RegCreateKey", "RegOpenKey", "RegOpenKeyEx", "GetFileVersionInfo"},
+                   Sub(sName) Assert.True(GetType(CAPI).GetMethod(sName).GetParameters().Last().ParameterType.HasElementType, sName))
     End Sub
 
 End Class

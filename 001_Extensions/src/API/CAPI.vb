@@ -359,7 +359,7 @@ ByVal hWnd As IntPtr
     End Function
 
     <DllImport("version.dll", EntryPoint:="GetFileVersionInfoA", CharSet:=CharSet.Ansi, ExactSpelling:=True, SetLastError:=True)>
-    Public Shared Function GetFileVersionInfo(<MarshalAs(UnmanagedType.VBByRefStr)> ByRef lptstrFilename As String, ByVal dwHandle As Int32, ByVal dwLen As Int32, ByVal lpData As Byte) As Int32
+    Public Shared Function GetFileVersionInfo(<MarshalAs(UnmanagedType.VBByRefStr)> ByRef lptstrFilename As String, ByVal dwHandle As Int32, ByVal dwLen As Int32, ByVal lpData() As Byte) As Int32
     End Function
 
     <DllImport("version.dll", EntryPoint:="GetFileVersionInfoSizeA", CharSet:=CharSet.Ansi, ExactSpelling:=True, SetLastError:=True)>
@@ -465,7 +465,7 @@ ByVal hWnd As IntPtr
     End Function
 
     <DllImport("version.dll", EntryPoint:="VerQueryValueA", CharSet:=CharSet.Ansi, ExactSpelling:=True, SetLastError:=True)>
-    Public Shared Function VerQueryValue(ByVal pBlock As Byte, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpSubBlock As String, ByVal lpBuffer As Int32, ByVal puLen As Int32) As Int32
+    Public Shared Function VerQueryValue(ByVal pBlock() As Byte, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpSubBlock As String, ByRef lpBuffer As IntPtr, ByRef puLen As Int32) As Int32
     End Function
 
     <DllImport("user32", EntryPoint:="WinHelpA", CharSet:=CharSet.Ansi, ExactSpelling:=True, SetLastError:=True)>
@@ -481,7 +481,7 @@ ByVal hWnd As IntPtr
     End Function
 
     <DllImport("mpr.dll", EntryPoint:="WNetGetConnectionA", CharSet:=CharSet.Ansi, ExactSpelling:=True, SetLastError:=True)>
-    Public Shared Function WNetGetConnection(<MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpszLocalName As String, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpszRemoteName As String, ByVal cbRemoteName As Int32) As Int64
+    Public Shared Function WNetGetConnection(<MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpszLocalName As String, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpszRemoteName As String, ByRef cbRemoteName As Int32) As Int64
     End Function
 
     ''' <summary>
@@ -500,11 +500,11 @@ ByVal hWnd As IntPtr
     End Function
 
     <DllImport("advapi32.dll", EntryPoint:="RegConnectRegistryA", CharSet:=CharSet.Ansi, ExactSpelling:=True, SetLastError:=True)>
-    Public Shared Function RegConnectRegistry(<MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpMachineName As String, ByVal hKey As Int32, ByVal phkResult As Int32) As Int32
+    Public Shared Function RegConnectRegistry(<MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpMachineName As String, ByVal hKey As Int32, ByRef phkResult As IntPtr) As Int32
     End Function
 
     <DllImport("advapi32.dll", EntryPoint:="RegCreateKeyA", CharSet:=CharSet.Ansi, ExactSpelling:=True, SetLastError:=True)>
-    Public Shared Function RegCreateKey(ByVal hKey As Int32, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpSubKey As String, ByVal phkResult As Int32) As Int32
+    Public Shared Function RegCreateKey(ByVal hKey As Int32, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpSubKey As String, ByRef phkResult As IntPtr) As Int32
     End Function
 
     <DllImport("advapi32.dll", EntryPoint:="RegDeleteKeyA", CharSet:=CharSet.Ansi, ExactSpelling:=True, SetLastError:=True)>
@@ -520,7 +520,7 @@ ByVal hWnd As IntPtr
     End Function
 
     <DllImport("advapi32.dll", EntryPoint:="RegEnumKeyExA", CharSet:=CharSet.Ansi, ExactSpelling:=True, SetLastError:=True)>
-    Public Shared Function RegEnumKeyEx(ByVal hKey As Int32, ByVal dwIndex As Int32, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpName As String, ByVal lpcbName As Int32, ByVal lpReserved As Int32, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpClass As String, ByVal lpcbClass As Int32, ByVal lpftLastWriteTime As System.Runtime.InteropServices.ComTypes.FILETIME) As Int32
+    Public Shared Function RegEnumKeyEx(ByVal hKey As Int32, ByVal dwIndex As Int32, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpName As String, ByRef lpcbName As Int32, ByVal lpReserved As Int32, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpClass As String, ByRef lpcbClass As Int32, ByRef lpftLastWriteTime As System.Runtime.InteropServices.ComTypes.FILETIME) As Int32
     End Function
 
     <DllImport("advapi32.dll", CharSet:=CharSet.Ansi, ExactSpelling:=True, SetLastError:=True)>
@@ -536,19 +536,19 @@ ByVal hWnd As IntPtr
     End Function
 
     <DllImport("advapi32.dll", EntryPoint:="RegOpenKeyA", CharSet:=CharSet.Ansi, ExactSpelling:=True, SetLastError:=True)>
-    Public Shared Function RegOpenKey(ByVal hKey As Int32, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpSubKey As String, ByVal phkResult As Int32) As Int32
+    Public Shared Function RegOpenKey(ByVal hKey As Int32, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpSubKey As String, ByRef phkResult As IntPtr) As Int32
     End Function
 
     <DllImport("advapi32.dll", EntryPoint:="RegOpenKeyExA", CharSet:=CharSet.Ansi, ExactSpelling:=True, SetLastError:=True)>
-    Public Shared Function RegOpenKeyEx(ByVal hKey As Int32, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpSubKey As String, ByVal ulOptions As Int32, ByVal samDesired As Int32, ByVal phkResult As Int32) As Int32
+    Public Shared Function RegOpenKeyEx(ByVal hKey As Int32, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpSubKey As String, ByVal ulOptions As Int32, ByVal samDesired As Int32, ByRef phkResult As IntPtr) As Int32
     End Function
 
     <DllImport("advapi32.dll", EntryPoint:="RegQueryInfoKeyA", CharSet:=CharSet.Ansi, ExactSpelling:=True, SetLastError:=True)>
-    Public Shared Function RegQueryInfoKey(ByVal hKey As Int32, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpClass As String, ByVal lpcbClass As Int32, ByVal lpReserved As Int32, ByVal lpcSubKeys As Int32, ByVal lpcbMaxSubKeyLen As Int32, ByVal lpcbMaxClassLen As Int32, ByVal lpcValues As Int32, ByVal lpcbMaxValueNameLen As Int32, ByVal lpcbMaxValueLen As Int32, ByVal lpcbSecurityDescriptor As Int32, ByVal lpftLastWriteTime As System.Runtime.InteropServices.ComTypes.FILETIME) As Int32
+    Public Shared Function RegQueryInfoKey(ByVal hKey As Int32, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpClass As String, ByRef lpcbClass As Int32, ByVal lpReserved As Int32, ByRef lpcSubKeys As Int32, ByRef lpcbMaxSubKeyLen As Int32, ByRef lpcbMaxClassLen As Int32, ByRef lpcValues As Int32, ByRef lpcbMaxValueNameLen As Int32, ByRef lpcbMaxValueLen As Int32, ByRef lpcbSecurityDescriptor As Int32, ByRef lpftLastWriteTime As System.Runtime.InteropServices.ComTypes.FILETIME) As Int32
     End Function
 
     <DllImport("advapi32.dll", EntryPoint:="RegQueryValueA", CharSet:=CharSet.Ansi, ExactSpelling:=True, SetLastError:=True)>
-    Public Shared Function RegQueryValue(ByVal hKey As Int32, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpSubKey As String, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpValue As String, ByVal lpcbValue As Int32) As Int32
+    Public Shared Function RegQueryValue(ByVal hKey As Int32, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpSubKey As String, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef lpValue As String, ByRef lpcbValue As Int32) As Int32
     End Function
 
     <DllImport("advapi32.dll", EntryPoint:="RegReplaceKeyA", CharSet:=CharSet.Ansi, ExactSpelling:=True, SetLastError:=True)>
