@@ -99,6 +99,12 @@ Public Class ErrorLogTests
             Assert.Contains("EntryType: " & CInt(EventLogEntryType.Error) & vbLf & "Source: ErrorLog", sEntries(0))
             Assert.Contains("Disk full" & vbNewLine & "No space" & vbNewLine & "Form1.Save", sEntries(0))
             Assert.Contains("EntryType: " & CInt(EventLogEntryType.Warning), sEntries(1))
+            ' A log that cannot be written to still leaves the message raised.
+            Dim oRaised As New List(Of ErrorDetail)
+            AddHandler oLog.ErrorLogged, Sub(oDetail) oRaised.Add(oDetail)
+            Environment.SetEnvironmentVariable("MONO_EVENTLOG_TYPE", "local:" & Path.Combine(GetType(ErrorLogTests).Assembly.Location, "log"))
+            oLog.LogMessage(LogStates.LSError, "Disk gone")
+            Assert.Equal("Disk gone", oRaised.Single().Summary)
         Finally
             Environment.SetEnvironmentVariable("MONO_EVENTLOG_TYPE", Nothing)
             Directory.Delete(sFolder, True)

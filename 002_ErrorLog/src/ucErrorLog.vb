@@ -46,6 +46,13 @@ Public Class ucErrorLog
     Public Sub LogMessage(ByVal oDetail As ErrorDetail)
 
         Try
+            ' Messages may be logged from worker threads; each is handled on the UI thread, where
+            ' the last row is read and changed.
+            If Me.InvokeRequired Then
+                Me.Invoke(New Action(Of ErrorDetail)(AddressOf LogMessage), oDetail)
+                Exit Sub
+            End If
+
             Dim bRepeat As Boolean
 
             Dim sLocation As String = oDetail.Location
@@ -56,8 +63,10 @@ Public Class ucErrorLog
                 ' The last frame of the exception's trace is the outermost method it passed
                 ' through. Its line number is 0 when no symbols are available, giving e.g. "Form1
                 ' L0".
-                Frame = st.GetFrame(st.FrameCount - 1)
-                sLocation += " L" + Frame.GetFileLineNumber().ToString()
+                If st.FrameCount > 0 Then
+                    Frame = st.GetFrame(st.FrameCount - 1)
+                    sLocation += " L" + Frame.GetFileLineNumber().ToString()
+                End If
             End If
 
             ' A fresh ListViewItem has only one subitem, so it is padded to five before subitems 1
@@ -102,9 +111,12 @@ Public Class ucErrorLog
 
                 ' Repeats are written to the event log only on their first occurrence.
                 If Not bRepeat Then
-                    ' If this write fails, the catch below also skips the ErrorLogged event for
-                    ' this message.
-                    EventLog.WriteEntry(LogWindowsName, oDetail.Summary + vbNewLine + oDetail.Detail + vbNewLine + sLocation, eEventLogEntryType)
+                    ' A failed write is only printed, so ErrorLogged is still raised.
+                    Try
+                        EventLog.WriteEntry(LogWindowsName, oDetail.Summary + vbNewLine + oDetail.Detail + vbNewLine + sLocation, eEventLogEntryType)
+                    Catch ex As Exception
+                        Debug.Print(ex.Message)
+                    End Try
                 End If
             End If
 
