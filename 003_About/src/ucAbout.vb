@@ -111,7 +111,7 @@ Public Class ucAbout
             tpLicenced.BackColor = Me.BackColor
             tpDonation.BackColor = Me.BackColor
             tpLicenced.Text = ""
-            tpLicenced.Text = ""
+            tpDonation.Text = ""
         Catch ex As Exception
             RaiseEvent ErrorRaised(New ErrorDetail(LogStates.LSError, ex.Message, "", sModule & "." & System.Reflection.MethodBase.GetCurrentMethod().Name, ex))
         End Try
