@@ -22,7 +22,7 @@ Public Class ucStatusLine
         Try
             ' Replaces the designer's error icon and "Status" placeholder with the information
             ' icon and a blank line.
-            lblIcon.ImageIndex = 0
+            lblIcon.ImageIndex = LogStates.LSInfo
             lblStatus.Text = ""
         Catch ex As Exception
             Debug.Print(ex.Message)
@@ -64,15 +64,15 @@ Public Class ucStatusLine
             Dim sText As String = ""
             Select Case oError.Status
                 Case LogStates.LSInfo
-                    sText = "Info @ " & oError.Summary & Chr(13) & Chr(10)
+                    sText = "Info @ " & oError.Summary & vbCrLf
                 Case LogStates.LSWarning
-                    sText = "Warning @ " & oError.Summary & Chr(13) & Chr(10)
+                    sText = "Warning @ " & oError.Summary & vbCrLf
                 Case LogStates.LSError
-                    sText = "Error @ " & oError.Summary & Chr(13) & Chr(10)
+                    sText = "Error @ " & oError.Summary & vbCrLf
                 Case LogStates.LSClear
-                    sText = "Clear @ " & oError.Summary & Chr(13) & Chr(10)
+                    sText = "Clear @ " & oError.Summary & vbCrLf
             End Select
-            sText += "Detail: " & oError.Detail & Chr(13) & Chr(10) & "Location: " & oError.Location
+            sText += "Detail: " & oError.Detail & vbCrLf & "Location: " & oError.Location
             MsgBox(sText)
         Catch ex As Exception
             Debug.Print(ex.Message)
@@ -81,7 +81,7 @@ Public Class ucStatusLine
     Private Sub cmdClear_Click(sender As Object, e As EventArgs) Handles cmdClear.Click
         oError = Nothing
         lblStatus.Text = ""
-        lblIcon.ImageIndex = 0
+        lblIcon.ImageIndex = LogStates.LSInfo
 
     End Sub
 
