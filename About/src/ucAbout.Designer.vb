@@ -29,7 +29,7 @@ Partial Class ucAbout
         Me.lblCopyright = New System.Windows.Forms.Label()
         Me.lblVersion = New System.Windows.Forms.Label()
         Me.lblVersionDate = New System.Windows.Forms.Label()
-        Me.Label1 = New System.Windows.Forms.Label()
+        Me.lblVersionCaption = New System.Windows.Forms.Label()
         Me.tabLicensing = New System.Windows.Forms.TabControl()
         Me.tpLicenced = New System.Windows.Forms.TabPage()
         Me.tpDonation = New System.Windows.Forms.TabPage()
@@ -103,14 +103,14 @@ Partial Class ucAbout
         Me.lblVersionDate.TabIndex = 14
         Me.lblVersionDate.Text = "VersionDate"
         '
-        'Label1
+        'lblVersionCaption
         '
-        Me.Label1.AutoSize = True
-        Me.Label1.Location = New System.Drawing.Point(412, 199)
-        Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(45, 13)
-        Me.Label1.TabIndex = 15
-        Me.Label1.Text = "Version:"
+        Me.lblVersionCaption.AutoSize = True
+        Me.lblVersionCaption.Location = New System.Drawing.Point(412, 199)
+        Me.lblVersionCaption.Name = "lblVersionCaption"
+        Me.lblVersionCaption.Size = New System.Drawing.Size(45, 13)
+        Me.lblVersionCaption.TabIndex = 15
+        Me.lblVersionCaption.Text = "Version:"
         '
         'tabLicensing
         '
@@ -228,7 +228,7 @@ Partial Class ucAbout
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.Controls.Add(Me.lblDocumentation)
         Me.Controls.Add(Me.tabLicensing)
-        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.lblVersionCaption)
         Me.Controls.Add(Me.lblVersionDate)
         Me.Controls.Add(Me.lblVersion)
         Me.Controls.Add(Me.lblCopyright)
@@ -259,7 +259,7 @@ Partial Class ucAbout
     Friend WithEvents lblCopyright As Label
     Friend WithEvents lblVersion As Label
     Friend WithEvents lblVersionDate As Label
-    Friend WithEvents Label1 As Label
+    Friend WithEvents lblVersionCaption As Label
     Friend WithEvents tabLicensing As TabControl
     Friend WithEvents tpLicenced As TabPage
     Friend WithEvents tpDonation As TabPage
