@@ -215,10 +215,9 @@ ByVal hWnd As IntPtr
     ''' and produce an enum value with no name.
     ''' </summary>
     Public Shared Function GetUserNotificationState() As NotificationStates
-        Dim iResult As Integer
         Dim iState As Integer
 
-        iResult = SHQueryUserNotificationState(iState)
+        SHQueryUserNotificationState(iState)
         Return CType(iState, NotificationStates)
     End Function
 
@@ -390,12 +389,11 @@ ByVal hWnd As IntPtr
         ' the terminating null. When the key or section is missing, the text of sDefault is
         ' returned instead.
         Dim strBuffer As New StringBuilder(500)
-        Dim lResultLength As Int32
 
         ' Passing Capacity as nSize keeps the API from writing past the end of the buffer. If the
         ' buffer size above changes, this size follows it.
-        lResultLength = GetPrivateProfileStringX(sApplication, sKeyName, sDefault, strBuffer,
-                                                 strBuffer.Capacity, sFileName)
+        GetPrivateProfileStringX(sApplication, sKeyName, sDefault, strBuffer,
+                                 strBuffer.Capacity, sFileName)
         GetPrivateProfileString = strBuffer.ToString
     End Function
 
