@@ -36,8 +36,7 @@ Public Class ucErrorLog
                      Optional ByVal sLocation As String = "", Optional ByVal oEx As Exception = Nothing)
 
         Try
-            Dim oDetail As New ErrorDetail(iStatus, sSummary, sDetail, sLocation, oEx)
-            LogMessage(oDetail)
+            LogMessage(New ErrorDetail(iStatus, sSummary, sDetail, sLocation, oEx))
         Catch ex As Exception
             Debug.Print(ex.Message)
         End Try
@@ -305,8 +304,7 @@ Public Class ucErrorLog
         Set(value As List(Of Integer))
             Dim i As Integer = 0
             For Each iWidth As Integer In value
-                Dim oColumn As ColumnHeader = lstOutput.Columns(i)
-                oColumn.Width = iWidth
+                lstOutput.Columns(i).Width = iWidth
                 i += 1
             Next
         End Set
