@@ -20,7 +20,7 @@ Public Class CSoftTimer
     End Sub
     Public Sub Wait(ByVal sInterval As Single)
         Dim lStartTickCount As Long
-        Dim sTimeout As Long
+        Dim lTimeout As Long
 
         If sInterval < 0.01 Then
             Exit Sub
@@ -28,9 +28,9 @@ Public Class CSoftTimer
 
         lStartTickCount = Environment.TickCount
         ' sInterval is in seconds: 1.5 sets the deadline 1500 ms after the start.
-        sTimeout = lStartTickCount + sInterval * 1000
+        lTimeout = lStartTickCount + sInterval * 1000
         ' Checks every 200 ms, so the wait may run up to that much past the deadline.
-        Do While Environment.TickCount < sTimeout
+        Do While Environment.TickCount < lTimeout
             Thread.Sleep(200)
             Thread.Yield()
         Loop
